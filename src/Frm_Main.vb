@@ -30,6 +30,7 @@ Public Class frm_Main
             ' 24 x 21 pixels x 3 bytes.
             If Inputfile.Length <> 1512 Then
                 MsgBox("Invalid Size!!!")
+                Inputfile.Close()
             Else
                 Inputfile.Read(Buffer, 0, 1512)
 
@@ -54,9 +55,8 @@ Public Class frm_Main
 
                 WorkBuffer(I) = 0
 
-                ' Drop the extension so the save dialog adds its own; the cut is at the last dot
-                ' anywhere in the path.
-                sfd_SpriteSaver.FileName = ofd_Loader.FileName.Substring(0, ofd_Loader.FileName.LastIndexOf("."))
+                ' Drop the extension so the save dialog adds its own.
+                sfd_SpriteSaver.FileName = System.IO.Path.ChangeExtension(ofd_Loader.FileName, Nothing)
 
                 Result = sfd_SpriteSaver.ShowDialog(Me)
 
@@ -82,6 +82,7 @@ Public Class frm_Main
             ' 320 x 200 pixels x 3 bytes; the output is 8000 bytes at 1 bit per pixel.
             If Inputfile.Length <> 192000 Then
                 MsgBox("Invalid Size!!!")
+                Inputfile.Close()
             Else
                 Inputfile.Read(Buffer, 0, 192000)
 
@@ -105,7 +106,7 @@ Public Class frm_Main
 
                 Next
 
-                sfd_BitmapSaver.FileName = ofd_Loader.FileName.Substring(0, ofd_Loader.FileName.LastIndexOf("."))
+                sfd_BitmapSaver.FileName = System.IO.Path.ChangeExtension(ofd_Loader.FileName, Nothing)
 
                 Result = sfd_BitmapSaver.ShowDialog(Me)
 
@@ -132,6 +133,7 @@ Public Class frm_Main
             ' per byte and 8000 bytes out.
             If Inputfile.Length <> 96000 Then
                 MsgBox("Invalid Size!!!")
+                Inputfile.Close()
             Else
                 Inputfile.Read(Buffer, 0, 96000)
 
@@ -228,7 +230,7 @@ Public Class frm_Main
 
                 ' Multicolour output has the same 8000-byte size, so it shares the bitmap save
                 ' dialog.
-                sfd_BitmapSaver.FileName = ofd_Loader.FileName.Substring(0, ofd_Loader.FileName.LastIndexOf("."))
+                sfd_BitmapSaver.FileName = System.IO.Path.ChangeExtension(ofd_Loader.FileName, Nothing)
 
                 Result = sfd_BitmapSaver.ShowDialog(Me)
 

@@ -113,9 +113,9 @@ Public Class ConverterTests
         Return (Row \ 8) * 320 + Column * 8 + (Row And 7)
     End Function
 
-    ''' <summary>Runs one job through its dialogs and returns the saved file once it is whole.</summary>
+    ''' <summary>Runs one job on an input file without an extension and returns the saved file once it is whole.</summary>
     Private Function Convert(ByVal Button As String, ByVal Input As Byte(), ByVal SaveTitle As String, ByVal Length As Integer) As Byte()
-        Dim InputPath As String = Path.Combine(WorkDir, "in.raw")
+        Dim InputPath As String = Path.Combine(WorkDir, "in")
         Dim OutputPath As String = Path.Combine(WorkDir, "out.c64")
         File.WriteAllBytes(InputPath, Input)
         Click(Button)
