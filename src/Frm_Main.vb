@@ -20,21 +20,21 @@ Public Class frm_Main
 
     Private Sub btn_ConvertSprite_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_ConvertSprite.Click
         Dim Result As DialogResult
-        Dim Inputfile As System.IO.Stream
+        Dim DataFile As System.IO.Stream
         Dim Buffer(1511) As Byte
         Dim WorkBuffer(63) As Byte
         Dim I As Integer
         Result = ofd_Loader.ShowDialog(Me)
         If Result = DialogResult.OK Then
-            Inputfile = ofd_Loader.OpenFile
+            DataFile = ofd_Loader.OpenFile
             ' 24 x 21 pixels x 3 bytes.
-            If Inputfile.Length <> 1512 Then
+            If DataFile.Length <> 1512 Then
                 MsgBox("Invalid Size!!!")
-                Inputfile.Close()
+                DataFile.Close()
             Else
-                Inputfile.Read(Buffer, 0, 1512)
+                DataFile.Read(Buffer, 0, 1512)
 
-                Inputfile.Close()
+                DataFile.Close()
 
                 For I = 0 To 62
 
@@ -61,9 +61,9 @@ Public Class frm_Main
                 Result = sfd_SpriteSaver.ShowDialog(Me)
 
                 If Result = DialogResult.OK Then
-                    Inputfile = New System.IO.FileStream(sfd_SpriteSaver.FileName, IO.FileMode.Create)
-                    Inputfile.Write(WorkBuffer, 0, 64)
-                    Inputfile.Close()
+                    DataFile = New System.IO.FileStream(sfd_SpriteSaver.FileName, IO.FileMode.Create)
+                    DataFile.Write(WorkBuffer, 0, 64)
+                    DataFile.Close()
 
                 End If
             End If
@@ -72,21 +72,21 @@ Public Class frm_Main
 
     Private Sub btn_ConvertBitmap_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_ConvertBitmap.Click
         Dim Result As DialogResult
-        Dim Inputfile As System.IO.Stream
+        Dim DataFile As System.IO.Stream
         Dim Buffer(191999) As Byte
         Dim WorkBuffer(7999) As Byte
         Dim I, X, Y As Integer
         Result = ofd_Loader.ShowDialog(Me)
         If Result = DialogResult.OK Then
-            Inputfile = ofd_Loader.OpenFile
+            DataFile = ofd_Loader.OpenFile
             ' 320 x 200 pixels x 3 bytes; the output is 8000 bytes at 1 bit per pixel.
-            If Inputfile.Length <> 192000 Then
+            If DataFile.Length <> 192000 Then
                 MsgBox("Invalid Size!!!")
-                Inputfile.Close()
+                DataFile.Close()
             Else
-                Inputfile.Read(Buffer, 0, 192000)
+                DataFile.Read(Buffer, 0, 192000)
 
-                Inputfile.Close()
+                DataFile.Close()
                 For I = 0 To 7999
                     X = I Mod 40
                     Y = CInt(Int(I / 40))
@@ -111,9 +111,9 @@ Public Class frm_Main
                 Result = sfd_BitmapSaver.ShowDialog(Me)
 
                 If Result = DialogResult.OK Then
-                    Inputfile = New System.IO.FileStream(sfd_BitmapSaver.FileName, IO.FileMode.Create)
-                    Inputfile.Write(WorkBuffer, 0, 8000)
-                    Inputfile.Close()
+                    DataFile = New System.IO.FileStream(sfd_BitmapSaver.FileName, IO.FileMode.Create)
+                    DataFile.Write(WorkBuffer, 0, 8000)
+                    DataFile.Close()
 
                 End If
             End If
@@ -122,22 +122,22 @@ Public Class frm_Main
 
     Private Sub btn_ConvertMulticolor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_ConvertMulticolor.Click
         Dim Result As DialogResult
-        Dim Inputfile As System.IO.Stream
+        Dim DataFile As System.IO.Stream
         Dim Buffer(95999) As Byte
         Dim WorkBuffer(7999) As Byte
         Dim I, X, Y As Integer
         Result = ofd_Loader.ShowDialog(Me)
         If Result = DialogResult.OK Then
-            Inputfile = ofd_Loader.OpenFile
+            DataFile = ofd_Loader.OpenFile
             ' 160 x 200 pixels x 3 bytes; each pixel becomes a 2-bit pair, so there are 4 pixels
             ' per byte and 8000 bytes out.
-            If Inputfile.Length <> 96000 Then
+            If DataFile.Length <> 96000 Then
                 MsgBox("Invalid Size!!!")
-                Inputfile.Close()
+                DataFile.Close()
             Else
-                Inputfile.Read(Buffer, 0, 96000)
+                DataFile.Read(Buffer, 0, 96000)
 
-                Inputfile.Close()
+                DataFile.Close()
                 ' Each pass reads 8 pixels (24 bytes) and fills two output bytes, one in cell X
                 ' and one in cell X+1, giving 40 cells per row.
                 For I = 0 To 3999
@@ -235,9 +235,9 @@ Public Class frm_Main
                 Result = sfd_BitmapSaver.ShowDialog(Me)
 
                 If Result = DialogResult.OK Then
-                    Inputfile = New System.IO.FileStream(sfd_BitmapSaver.FileName, IO.FileMode.Create)
-                    Inputfile.Write(WorkBuffer, 0, 8000)
-                    Inputfile.Close()
+                    DataFile = New System.IO.FileStream(sfd_BitmapSaver.FileName, IO.FileMode.Create)
+                    DataFile.Write(WorkBuffer, 0, 8000)
+                    DataFile.Close()
 
                 End If
             End If
