@@ -89,7 +89,7 @@ Public Class frm_Main
                 DataFile.Close()
                 For I = 0 To 7999
                     X = I Mod 40
-                    Y = CInt(Int(I / 40))
+                    Y = Int(I / 40)
                     ' Reorder from row order to 8x8-cell order: each cell holds 8 consecutive row
                     ' bytes, and a row of 40 cells takes 320 bytes. E.g. I=41 (column 1, row 1)
                     ' lands at 8+1 = 9, and I=320 (row 8) lands at 320.
@@ -142,7 +142,7 @@ Public Class frm_Main
                 ' and one in cell X+1, giving 40 cells per row.
                 For I = 0 To 3999
                     X = (I Mod 20) * 2
-                    Y = CInt(Int(I / 20))
+                    Y = Int(I / 20)
                     Y = (Int(Y / 8) * 320) + (X * 8) + (Y And 7)
                     WorkBuffer(Y) = 0
                     ' A pixel's 2-bit value is the OR of its channels that are exactly 255: red
